@@ -9,7 +9,12 @@ Public Class AvatarTests
         ui.IsBackground = True
         ui.Start()
         WaitFor(Function() myFormLibrary.frmAvatar IsNot Nothing AndAlso myFormLibrary.frmAvatar.IsHandleCreated)
-        Return OnAvatar(Function() Application.OpenForms.Cast(Of Form).Single(Function(f) f.GetType().Name = "frmMain"))
+        Dim found As Form = Nothing
+        WaitFor(Function() OnAvatar(Function()
+                                        found = Application.OpenForms.Cast(Of Form).SingleOrDefault(Function(f) f.GetType().Name = "frmMain")
+                                        Return found IsNot Nothing AndAlso found.Visible
+                                    End Function))
+        Return found
     End Function
 
     Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
@@ -42,8 +47,10 @@ Public Class AvatarTests
 
     ' Presses a button on the active avatar window, as a user does, and gives its place at that moment.
     Private Function Press(ByVal button As MouseButtons) As Point
-        OnAvatar(AddressOf Avatar.Activate)
-        WaitFor(Function() OnAvatar(Function() Form.ActiveForm Is Avatar))
+        WaitFor(Function() OnAvatar(Function()
+                                        Avatar.Activate()
+                                        Return Form.ActiveForm Is Avatar
+                                    End Function))
         Return OnAvatar(Function()
                             Raise("OnMouseDown", New MouseEventArgs(button, 1, 5, 5, 0))
                             Return Avatar.Location
