@@ -37,7 +37,8 @@ Partial Public Class frmAvatar
     End Sub
 
     Private Sub frmAvatar_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
-        ' Leaving resets the flag, so the next press shows the frame.
+        ' Leaving hides the frame and resets the flag, so the next press shows the frame.
+        Me.FormBorderStyle = FormBorderStyle.None
         frmMain.CurrentAvatar.BorderVisibility = False
         frmMain.CurrentAvatar.BorderHasBeenVisibleFor = 0
     End Sub

@@ -115,6 +115,7 @@ Public Class AvatarTests
         Press(MouseButtons.Left)
         State.BorderHasBeenVisibleFor = 3
         Leave()
+        Assert.Equal(FormBorderStyle.None, OnAvatar(Function() Avatar.FormBorderStyle))
         Assert.False(State.BorderVisibility)
         Assert.Equal(0, State.BorderHasBeenVisibleFor)
         Press(MouseButtons.Left)
