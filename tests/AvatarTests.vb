@@ -61,9 +61,9 @@ Public Class AvatarTests
         OnAvatar(Sub() Raise("OnMouseLeave", EventArgs.Empty))
     End Sub
 
-    Private Function Raise(ByVal handler As String, ByVal e As EventArgs) As Object
-        Return GetType(Control).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Avatar, {e})
-    End Function
+    Private Sub Raise(ByVal handler As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Avatar, {e})
+    End Sub
 
     <Fact>
     Public Sub StartShowsTheAvatarAndStoresIt()
